@@ -1,0 +1,1 @@
+<%@ Application ClassName="HelpDeskApplication" Inherits="ASP.global_asax" %>
