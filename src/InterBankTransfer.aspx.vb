@@ -258,6 +258,10 @@ Public Class InterBankTransfer
     Private Sub uxMakePayment_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles uxMakePayment.CheckedChanged
         CloseAllPanels()
         uxMakePaymentPanel.Visible = True
+        uxPaymentDetails.Visible = True
+        uxPaymentPasswordPanel.Visible = False
+        GetClientAccount()
+        LoabBeneficiary(False, 1)
     End Sub
     ''' <summary>
     ''' Hides all four mode panels. Each mode handler calls this first, then shows only its own
@@ -405,6 +409,8 @@ Public Class InterBankTransfer
 
     Private Sub uxDeleteBeneficiaryGrid_RowCommand(ByVal sender As Object, ByVal e As System.Web.UI.WebControls.GridViewCommandEventArgs) Handles uxDeleteBeneficiaryGrid.RowCommand
         Try
+            ' The pager's Page command reaches here too; PageIndexChanging handles it.
+            If e.CommandName = "Page" Then Return
             LoadDetailsToDelete(e.CommandArgument)
         Catch ex As Exception
             MessageBox.Show(ex.Message)
