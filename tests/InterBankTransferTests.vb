@@ -28,12 +28,16 @@ Public Module Steps
         If objPages.Count > 0 Then b.PostBack(GridId, "Page$" & objPages(objPages.Count - 1).Groups(1).Value)
     End Sub
 
+    Public Sub SelectBeneficiary(ByVal b As Browser, ByVal ModeId As String, ByVal GridId As String, ByVal AccountNo As String)
+        b.ChooseMode(ModeId)
+        ShowLastPage(b, GridId)
+        b.Click(b.RowButton(GridId, AccountNo))
+    End Sub
+
     ''' <summary>Adds a beneficiary, selects it in Confirm mode and goes on to the OTP step.</summary>
     Public Function ReachConfirmOtpStep(ByVal b As Browser) As String
         Dim mAccountNo As String = AddBeneficiary(b)
-        b.ChooseMode("uxConfirmBeneficiary")
-        ShowLastPage(b, "uxConfirmBeneficiaryGrid")
-        b.Click(b.RowButton("uxConfirmBeneficiaryGrid", mAccountNo))
+        SelectBeneficiary(b, "uxConfirmBeneficiary", "uxConfirmBeneficiaryGrid", mAccountNo)
         b.Click("uxConfirmBenificiary")
         Return mAccountNo
     End Function
@@ -204,9 +208,7 @@ Public Class DeleteBeneficiaryTests
     Public Sub DeleteRemovesTheBeneficiaryOfAUserWithoutProfilePassword()
         Dim b As New Browser(Anna)
         Dim mAccountNo As String = AddBeneficiary(b)
-        b.ChooseMode("uxDeleteBeneficiary")
-        ShowLastPage(b, "uxDeleteBeneficiaryGrid")
-        b.Click(b.RowButton("uxDeleteBeneficiaryGrid", mAccountNo))
+        SelectBeneficiary(b, "uxDeleteBeneficiary", "uxDeleteBeneficiaryGrid", mAccountNo)
         Assert.Equal({mAccountNo, "Pending"}, {b.Value("uxdeleteBeneficiaryAccountNo"), b.Value("uxdeleteBeneficiaryStatus")})
         Assert.Equal("Delete", b.Value("uxDeleteConfirm"))
         b.Click("uxDeleteConfirm")
@@ -218,9 +220,7 @@ Public Class DeleteBeneficiaryTests
     Public Sub ProfilePasswordStepDeletesOnlyWithTheRightPassword()
         Dim b As New Browser(Bruno)
         Dim mAccountNo As String = AddBeneficiary(b)
-        b.ChooseMode("uxDeleteBeneficiary")
-        ShowLastPage(b, "uxDeleteBeneficiaryGrid")
-        b.Click(b.RowButton("uxDeleteBeneficiaryGrid", mAccountNo))
+        SelectBeneficiary(b, "uxDeleteBeneficiary", "uxDeleteBeneficiaryGrid", mAccountNo)
         Assert.Equal("Confirm", b.Value("uxDeleteConfirm"))
         b.Click("uxDeleteConfirm")
         Assert.Equal("C1002", b.Value("uxdeleteLoginID"))
