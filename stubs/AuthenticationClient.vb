@@ -14,15 +14,7 @@ Namespace MelleLio.WsHelpDesk.Proxy
         ''' Table "Account" holds the user's accounts.
         ''' </summary>
         Public Function GetHdAccountsAndMenus(ByVal UserId As Integer, ByVal ParentLoginId As String) As DataSet
-            Dim objDs As New DataSet()
-            SyncLock Data
-                Dim objTable As DataTable = Data.Tables("Account").Clone()
-                objDs.Tables.Add(objTable)
-                For Each objRow As DataRow In Rows("Account", "UserId", UserId)
-                    objTable.ImportRow(objRow)
-                Next
-            End SyncLock
-            Return objDs
+            Return Copy("Account", "UserId", UserId, Function(objRow) True)
         End Function
 
         ''' <summary>
@@ -30,16 +22,7 @@ Namespace MelleLio.WsHelpDesk.Proxy
         ''' transaction password, 2 the profile password.
         ''' </summary>
         Public Function AuthenticateTranPwd(ByVal UserName As String, ByVal Password As String, ByVal SessionId As String, ByVal LoginInfo As String, ByVal PasswordType As Integer) As DataSet
-            Dim objDs As New DataSet()
-            SyncLock Data
-                Dim objTable As DataTable = Data.Tables("User").Clone()
-                objDs.Tables.Add(objTable)
-                Dim objUser As DataRow = Rows("User", "LoginName", UserName).FirstOrDefault()
-                If objUser IsNot Nothing AndAlso CStr(objUser(If(PasswordType = 1, "TransactionPassword", "ProfilePassword"))) = Password Then
-                    objTable.ImportRow(objUser)
-                End If
-            End SyncLock
-            Return objDs
+            Return Copy("User", "LoginName", UserName, Function(objRow) CStr(objRow(If(PasswordType = 1, "TransactionPassword", "ProfilePassword"))) = Password)
         End Function
 
     End Class

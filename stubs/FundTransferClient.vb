@@ -29,19 +29,9 @@ Namespace MelleLio.WsHelpDesk.Proxy
         ''' confirmed ones when IsList is 1, else all; only BeneficiaryId's when it is not 0.
         ''' </summary>
         Public Function LoadBeneficiary(ByVal UserId As Integer, ByVal IsInterBank As Boolean, ByVal IsForConfirmation As Boolean, ByVal BeneficiaryId As Integer, ByVal IsList As Short) As DataSet
-            Dim objDs As New DataSet()
-            SyncLock Data
-                Dim objTable As DataTable = Data.Tables("Beneficiary").Clone()
-                objDs.Tables.Add(objTable)
-                For Each objRow As DataRow In Rows("Beneficiary", "UserId", UserId)
-                    If CBool(objRow("IsInterBank")) <> IsInterBank Then Continue For
-                    If BeneficiaryId <> 0 AndAlso CInt(objRow("Id")) <> BeneficiaryId Then Continue For
-                    If IsList = 1 AndAlso CStr(objRow("Status")) <> Confirmed Then Continue For
-                    If IsList = 0 AndAlso IsForConfirmation AndAlso CStr(objRow("Status")) <> Pending Then Continue For
-                    objTable.ImportRow(objRow)
-                Next
-            End SyncLock
-            Return objDs
+            Return Copy("Beneficiary", "UserId", UserId, Function(objRow) CBool(objRow("IsInterBank")) = IsInterBank AndAlso
+                (BeneficiaryId = 0 OrElse CInt(objRow("Id")) = BeneficiaryId) AndAlso
+                (If(IsList = 1, CStr(objRow("Status")) = Confirmed, Not IsForConfirmation OrElse CStr(objRow("Status")) = Pending)))
         End Function
 
         Public Function ConfirmBeneficiary(ByVal BeneficiaryId As Integer, ByVal Mode As Integer) As String

@@ -46,6 +46,22 @@ Namespace MelleLio.WsHelpDesk.Proxy
             Return objRows
         End Function
 
+        ''' <summary>
+        ''' A DataSet whose one table holds the rows of a table whose column holds the value and
+        ''' that Keep keeps.
+        ''' </summary>
+        Friend Function Copy(ByVal TableName As String, ByVal ColumnName As String, ByVal Value As Object, ByVal Keep As Func(Of DataRow, Boolean)) As DataSet
+            Dim objDs As New DataSet()
+            SyncLock Data
+                Dim objTable As DataTable = Data.Tables(TableName).Clone()
+                objDs.Tables.Add(objTable)
+                For Each objRow As DataRow In Rows(TableName, ColumnName, Value)
+                    If Keep(objRow) Then objTable.ImportRow(objRow)
+                Next
+            End SyncLock
+            Return objDs
+        End Function
+
         Friend Function FindUser(ByVal ColumnName As String, ByVal Value As Object) As DataRow
             SyncLock Data
                 Return Rows("User", ColumnName, Value).FirstOrDefault()
