@@ -275,6 +275,8 @@ Public Class InterBankTransfer
         uxConfirmBeneficiaryPanel.Visible = False
         uxMakePaymentPanel.Visible = False
         uxDeleteBeneficiaryPanel.Visible = False
+        uxDeleteBeneficiaryDetails.Visible = False
+        uxDeleteBeneficiaryConfirm.Visible = False
     End Sub
     ''' <summary>
     ''' With IsList 0, the routine fills the confirm grid (IsForConfirmation True) or the delete

@@ -236,6 +236,15 @@ Public Class DeleteBeneficiaryTests
     End Sub
 
     <Fact>
+    Public Sub SwitchingModeLeavesNoDeleteStepAndRegisterWorks()
+        Dim b As New Browser(Bruno)
+        SelectBeneficiary(b, "uxDeleteBeneficiary", "uxDeleteBeneficiaryGrid", AddBeneficiary(b))
+        Assert.True(b.Shows("uxDeleteBeneficiaryDetails"))
+        AddBeneficiary(b)
+        Assert.False(b.Shows("uxDeleteBeneficiaryDetails"))
+    End Sub
+
+    <Fact>
     Public Sub PagingShowsTheNextPageOfTheList()
         Dim b As New Browser(Anna)
         Dim mLast As String = Nothing
