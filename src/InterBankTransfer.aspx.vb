@@ -127,6 +127,7 @@ Public Class InterBankTransfer
             End If
             Dim objFundtransferClient As New FundTransferClient()
             Dim mRetval As String = objFundtransferClient.RegisterBeneficiary(SessionHelper.User.UserId, True, uxBeneficiaryName.Text, uxBeneficiaryAcNo.Text, uxRoutingNo.Text)
+            objFundtransferClient.Close()
 
 
             ' RegisterBeneficiary returns text. A positive whole number is the new beneficiary ID,
@@ -284,8 +285,9 @@ Public Class InterBankTransfer
     ''' as a message rather than thrown.
     ''' </summary>
     Private Sub LoabBeneficiary(ByVal IsForConfirmation As Boolean, Optional ByVal IsList As Short = 0)
+        Dim objSrvClient As FundTransferClient = Nothing
         Try
-            Dim objSrvClient As New FundTransferClient()
+            objSrvClient = New FundTransferClient()
             Dim objDs As New DataSet()
             If IsList = 0 Then
                 ' A fourth argument of 0 is used when listing. LoadDetailsToConfirm and
@@ -343,9 +345,10 @@ Public Class InterBankTransfer
 
                 End If
             End If
-            objSrvClient.Close()
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+        Finally
+            If objSrvClient IsNot Nothing Then objSrvClient.Close()
         End Try
     End Sub
 
@@ -375,6 +378,7 @@ Public Class InterBankTransfer
         Dim objSrvClient As New FundTransferClient()
         Dim objDs As New DataSet()
         objDs = objSrvClient.LoadBeneficiary(SessionHelper.User.UserId, True, True, BeneID, 0)
+        objSrvClient.Close()
         If objDs.Tables.Count > 0 Then
             If objDs.Tables(0).Rows.Count > 0 Then
                 uxConfirmBenName.Text = objDs.Tables(0).Rows(0).Item("BenName")
@@ -431,6 +435,7 @@ Public Class InterBankTransfer
         Dim objSrvClient As New FundTransferClient()
         Dim objDs As New DataSet()
         objDs = objSrvClient.LoadBeneficiary(SessionHelper.User.UserId, True, False, BeneID, 0)
+        objSrvClient.Close()
         If objDs.Tables.Count > 0 Then
             If objDs.Tables(0).Rows.Count > 0 Then
                 uxdeleteBeneficiaryName.Text = objDs.Tables(0).Rows(0).Item("BenName")
@@ -474,7 +479,8 @@ Public Class InterBankTransfer
                 End If
                 Dim objFundtransferClient As New FundTransferClient()
                 Dim mRetval As String = objFundtransferClient.DeleteBeneficiary(CInt(uxDeleteBeneID.Value))
-                If mRetval = 0 Then
+                objFundtransferClient.Close()
+                If mRetval = "0" Then
                     uxDeleteBeneficiary_CheckedChanged(Nothing, Nothing)
                     MessageBox.Show(String.Format("Inter Bank Beneficiary deleted successfully."), MessageBox.eMessageType.Success)
                 Else
@@ -504,6 +510,7 @@ Public Class InterBankTransfer
             End If
             Dim objFundtransferClient As New FundTransferClient()
             Dim mRetval As String = objFundtransferClient.DeleteBeneficiary(CInt(uxDeleteBeneID.Value))
+            objFundtransferClient.Close()
 
             ' The service returns "0" on success. Any other text is its error message, which is
             ' thrown so the catch below shows it.
@@ -573,6 +580,7 @@ Public Class InterBankTransfer
             Dim objFundtransferClient As New FundTransferClient()
             ' The mode 6 passed here is the same mode used to send and to check the code.
             Dim mRetval As String = objFundtransferClient.ConfirmBeneficiary(CInt(uxConfirmBeneID.Value), 6)
+            objFundtransferClient.Close()
 
             ' "0" means the beneficiary was confirmed. The grid is then reloaded, and that
             ' beneficiary should no longer appear among those awaiting confirmation.
