@@ -236,7 +236,7 @@ Public Class InterBankTransfer
         CloseAllPanels()
         uxConfirmBeneficiaryPanel.Visible = True
         uxResendConfirmOTP.Text = "Send OTP"
-        LoabBeneficiary(True)
+        LoadBeneficiary(True)
     End Sub
 
 
@@ -254,7 +254,7 @@ Public Class InterBankTransfer
         uxDeleteBeneficiaryGrid.Visible = True
         uxDeleteBeneficiaryDetails.Visible = False
         uxDeleteBeneficiaryConfirm.Visible = False
-        LoabBeneficiary(False)
+        LoadBeneficiary(False)
     End Sub
     Private Sub uxMakePayment_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles uxMakePayment.CheckedChanged
         CloseAllPanels()
@@ -262,7 +262,7 @@ Public Class InterBankTransfer
         uxPaymentDetails.Visible = True
         uxPaymentPasswordPanel.Visible = False
         GetClientAccount()
-        LoabBeneficiary(False, 1)
+        LoadBeneficiary(False, 1)
     End Sub
     ''' <summary>
     ''' Hides all four mode panels. Each mode handler calls this first, then shows only its own
@@ -284,7 +284,7 @@ Public Class InterBankTransfer
     ''' grid (False). Any other value fills the payment beneficiary list instead. Errors are shown
     ''' as a message rather than thrown.
     ''' </summary>
-    Private Sub LoabBeneficiary(ByVal IsForConfirmation As Boolean, Optional ByVal IsList As Short = 0)
+    Private Sub LoadBeneficiary(ByVal IsForConfirmation As Boolean, Optional ByVal IsList As Short = 0)
         Dim objSrvClient As FundTransferClient = Nothing
         Try
             objSrvClient = New FundTransferClient()
@@ -358,7 +358,7 @@ Public Class InterBankTransfer
     ''' </summary>
     Private Sub uxConfirmBeneficiaryGrid_PageIndexChanging(ByVal sender As Object, ByVal e As System.Web.UI.WebControls.GridViewPageEventArgs) Handles uxConfirmBeneficiaryGrid.PageIndexChanging
         uxConfirmBeneficiaryGrid.PageIndex = e.NewPageIndex
-        LoabBeneficiary(True)
+        LoadBeneficiary(True)
     End Sub
 
     Private Sub uxConfirmBeneficiaryGrid_RowCommand(ByVal sender As Object, ByVal e As System.Web.UI.WebControls.GridViewCommandEventArgs) Handles uxConfirmBeneficiaryGrid.RowCommand
@@ -538,7 +538,7 @@ Public Class InterBankTransfer
     ''' </summary>
     Private Sub uxDeleteBeneficiaryGrid_PageIndexChanging(ByVal sender As Object, ByVal e As System.Web.UI.WebControls.GridViewPageEventArgs) Handles uxDeleteBeneficiaryGrid.PageIndexChanging
         uxDeleteBeneficiaryGrid.PageIndex = e.NewPageIndex
-        LoabBeneficiary(False)
+        LoadBeneficiary(False)
     End Sub
 
     ''' <summary>
