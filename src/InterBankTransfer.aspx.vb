@@ -134,7 +134,7 @@ Public Class InterBankTransfer
             ' so "17" is reported as ID [ 17 ]. Anything else, such as "0" or an error sentence,
             ' is thrown and shown by the catch.
             If IsNumeric(mRetval) AndAlso CInt(mRetval) > 0 Then
-                MessageBox.Show(String.Format("Inter Bank Beneficiary registered successfully and your Beneficiary ID is [ {0} ]", mRetval.ToString()))
+                MessageBox.Show(String.Format("Inter Bank Beneficiary registered successfully and your Beneficiary ID is [ {0} ]", mRetval))
                 ' The three inputs are cleared after success, so pressing the button again does
                 ' not post the same beneficiary a second time.
                 PageHelper.ResetControls(eControlState.DefaultState, uxBeneficiaryName, uxBeneficiaryAcNo, uxRoutingNo)
@@ -216,7 +216,7 @@ Public Class InterBankTransfer
             If Not BizGlobalModule.ValidateOTP(SessionHelper.LoggedInClientId, uxPaymentOTP.Text, 7, "", uxPaymentPassword.Text, Request, SessionHelper.LoggedInUserId, Session.SessionID) Then Return False
         End If
 
-        If uxDeleteBeneficiaryDetails.Visible = True Then
+        If uxDeleteBeneficiaryDetails.Visible Then
             If SessionHelper.IsProfilePasswordRequired Then
                 If uxConFirmBenProfilePassword.Text = String.Empty Then
                     MessageBox.Show("Please Enter Profile password for delete benefeciary", MessageBox.eMessageType.Attention)
@@ -400,12 +400,10 @@ Public Class InterBankTransfer
             uxConfirmDetails.Visible = False
             uxConfirmTrPassword.Visible = True
             uxConfirmOTP.Text = String.Empty
-            Dim mLoginName As String
             Dim objSvClient As New AuthenticationClient()
             ' CShort throws OverflowException for a user ID outside -32768 to 32767. The catch
             ' below shows that message.
-            mLoginName = objSvClient.GetLoginName(CShort(SessionHelper.User.UserId))
-            uxConfirmBenLoginID.Text = mLoginName
+            uxConfirmBenLoginID.Text = objSvClient.GetLoginName(CShort(SessionHelper.User.UserId))
             uxConFirmBenPassord.Text = ""
         Catch ex As Exception
             MessageBox.Show(ex.Message)
@@ -482,7 +480,7 @@ Public Class InterBankTransfer
                 objFundtransferClient.Close()
                 If mRetval = "0" Then
                     uxDeleteBeneficiary_CheckedChanged(Nothing, Nothing)
-                    MessageBox.Show(String.Format("Inter Bank Beneficiary deleted successfully."), MessageBox.eMessageType.Success)
+                    MessageBox.Show("Inter Bank Beneficiary deleted successfully.", MessageBox.eMessageType.Success)
                 Else
                     Throw New ApplicationException(mRetval)
                 End If
@@ -516,7 +514,7 @@ Public Class InterBankTransfer
             ' thrown so the catch below shows it.
             If mRetval = "0" Then
                 uxDeleteBeneficiary_CheckedChanged(Nothing, Nothing)
-                MessageBox.Show(String.Format("Inter Bank Beneficiary deleted successfully."), MessageBox.eMessageType.Success)
+                MessageBox.Show("Inter Bank Beneficiary deleted successfully.", MessageBox.eMessageType.Success)
             Else
                 Throw New ApplicationException(mRetval)
             End If
@@ -586,7 +584,7 @@ Public Class InterBankTransfer
             ' beneficiary should no longer appear among those awaiting confirmation.
             If mRetval = "0" Then
                 uxConfirmBeneficiary_CheckedChanged(Nothing, Nothing)
-                MessageBox.Show(String.Format("Inter Bank Beneficiary confirmed successfully."))
+                MessageBox.Show("Inter Bank Beneficiary confirmed successfully.")
             Else
                 Throw New ApplicationException(mRetval)
             End If
@@ -623,10 +621,8 @@ Public Class InterBankTransfer
             End If
             uxPaymentDetails.Visible = False
             uxPaymentPasswordPanel.Visible = True
-            Dim mLoginName As String
             Dim objSvClient As New AuthenticationClient()
-            mLoginName = objSvClient.GetLoginName(CShort(SessionHelper.User.UserId))
-            uxPaymentLoginID.Text = mLoginName
+            uxPaymentLoginID.Text = objSvClient.GetLoginName(CShort(SessionHelper.User.UserId))
         Catch ex As Exception
             MessageBox.Show(ex.Message)
         End Try
@@ -684,7 +680,6 @@ Public Class InterBankTransfer
     ''' least one row counts as success.
     ''' </summary>
     Private Function ValidateTranPassword(ByVal UserName As String, ByVal Pwd As String) As Boolean
-        Dim strCon As New StringBuilder()
         Dim mValidLevel As Integer
         Dim ds As New DataSet()
         Try
@@ -702,7 +697,7 @@ Public Class InterBankTransfer
             ' same position.
             For iIndex As Integer = 0 To Request.ServerVariables.AllKeys.GetUpperBound(0)
                 If Not IgnoredReqServerVars.Contains(Request.ServerVariables.AllKeys(iIndex)) Then
-                    If (Not String.IsNullOrEmpty(Request.ServerVariables(iIndex))) AndAlso (Not String.IsNullOrEmpty(Request.ServerVariables(iIndex))) Then
+                    If Not String.IsNullOrEmpty(Request.ServerVariables(iIndex)) Then
                         kvpCollection.AppendFormat("<{0}>{1}</{0}>", Request.ServerVariables.AllKeys(iIndex), Request.ServerVariables(iIndex))
                     End If
                 End If
@@ -710,8 +705,6 @@ Public Class InterBankTransfer
             IgnoredReqServerVars = Nothing
             kvpCollection.Append("</loginInfo>")
 
-            Dim objCon As DataTable = New DataTable("AuthTable")
-            ds = New DataSet()
             Dim objsvClient As New AuthenticationClient
             ds = objsvClient.AuthenticateTranPwd(UserName.Trim(), Pwd.Trim, Session.SessionID, kvpCollection.ToString(), 1)
             If ds.Tables(0).Rows.Count > 0 Then
