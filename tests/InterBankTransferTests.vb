@@ -1,4 +1,4 @@
-' The page's jobs, through the real host, one user session a Browser. Each test makes its own
+' The page's four modes, through the real host, one user session a Browser. Each test makes its own
 ' beneficiaries; the tests run one at a time, as they share the two seed users' lists.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
